@@ -1,0 +1,9 @@
+Option Strict Off
+Option Explicit On
+Imports Microsoft.VisualBasic.ApplicationServices
+
+Namespace My
+Partial Friend Class MyApplication
+
+End Class
+End Namespace
