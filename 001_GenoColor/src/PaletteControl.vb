@@ -15,9 +15,9 @@ Public Class PaletteControl
     Public Event paletteDragDopEvent(ByVal sender As Object, ByVal e As paletteControlEventArgs)
 
     'fields
-    Private _Firsts() As Integer = {8, 3, -1, -1, -1} 'first color idx in cell array when in mode : Patch16,Patch4,MxN,Slim,Huge
-    Private _Gaps() As Integer = {0, 0, 1, 5, 1} 'spacing in pixels in mode : Patch16,Patch4,MxN,Slim,Huge
-    Private _CellSize() As Size = {New Size(40, 40), New Size(80, 100), New Size(17, 17), New Size(25, 25), New Size(30, 30)} 'cell size in mode : Patch16,Patch4,MxN,Slim,Huge
+    Private _Firsts() As Integer = {8, 3, -1, -1, -1} 'first color idx in cell array when in mode : Patch16,Patch4,Slim,MxN,Huge
+    Private _Gaps() As Integer = {0, 0, 1, 5, 1} 'spacing in pixels in mode : Patch16,Patch4,Slim,MxN,Huge
+    Private _CellSize() As Size = {New Size(40, 40), New Size(80, 100), New Size(17, 17), New Size(25, 25), New Size(30, 30)} 'cell size in mode : Patch16,Patch4,Slim,MxN,Huge
     Private _customM As Integer = 10 'Custom Cell rows
     Private _customN As Integer = 10 'Custom Cell columns
     Private _slimM As Integer = 17 'Slim cell rows
@@ -194,6 +194,53 @@ Public Class PaletteControl
         End Set
     End Property
 #End Region
+    'builds the cells of the current style, lays them out and colors them round the base color
+    Private Sub MakePalette()
+        Dim sz As Size = Me._CellSize(CInt(Me._Style))
+        Dim gap As Integer = Me._Gaps(CInt(Me._Style))
+        Dim rows() As Integer = {0, 0, Me._slimM, Me._customM, Me._hugeM}
+        Dim cols() As Integer = {0, 0, Me._slimN, Me._customN, Me._hugeN}
+
+        Me._Cells = New CellList
+        Me._PaletteRect = New Rectangle(0, 0, 0, 0)
+        Select Case Me._Style
+            Case PaletteStyle.Patch16
+                'ring of a 5x5 grid, the centre (index 8) fills the middle 3x3
+                For r As Integer = 0 To 4
+                    For c As Integer = 0 To 4
+                        If r = 0 Or r = 4 Or c = 0 Or c = 4 Then
+                            Me.addCell(New Rectangle(c * sz.Width, r * sz.Height, sz.Width, sz.Height), -1, -1)
+                        ElseIf r = 2 And c = 2 Then
+                            Me.addCell(New Rectangle(sz.Width, sz.Height, 3 * sz.Width, 3 * sz.Height), -1, -1)
+                        End If
+                    Next
+                Next
+            Case PaletteStyle.Patch4
+                'left, top middle, right, centre (over left and right), bottom middle
+                For Each r As Rectangle In New Rectangle() {New Rectangle(0, 0, 160, 300), New Rectangle(160, 0, 80, 90), _
+                    New Rectangle(240, 0, 160, 300), New Rectangle(80, 90, 240, 120), New Rectangle(160, 210, 80, 90)}
+                    Me.addCell(r, -1, -1)
+                Next
+            Case Else
+                For r As Integer = 0 To rows(CInt(Me._Style)) - 1
+                    For c As Integer = 0 To cols(CInt(Me._Style)) - 1
+                        Me.addCell(New Rectangle(c * (sz.Width + gap), r * (sz.Height + gap), sz.Width, sz.Height), r, c)
+                    Next
+                Next
+        End Select
+        Me.Size = Me._PaletteRect.Size
+        If Me._CurrentIdx >= Me._Cells.Count Then Me._CurrentIdx = 0
+        Me.GenerateColors()
+    End Sub
+
+    Private Sub addCell(ByVal r As Rectangle, ByVal row As Integer, ByVal col As Integer)
+        Dim c As New Cell(Color.White, r, Me._Cells.Count)
+        c.row = row
+        c.col = col
+        Me._Cells.Add(r.Location.ToString(), c)
+        Me._PaletteRect = Rectangle.Union(Me._PaletteRect, r)
+    End Sub
+
     Public Sub GenerateColors()
 
         Dim tmpColor As Color = Me.pColor
@@ -614,10 +661,8 @@ Public Class PaletteControl
                 End If
             Next
 
-            'make sure the 1st color is set (it might be overriden)
-            If Me._Firsts(CInt(Me.Style)) >= 0 Then
-                Me.pColor = CType(Me._Cells.GetCell(Me._Firsts(CInt(Me.Style))).ccolor, Color)
-            End If
+            'select the 1st color as loaded, without generating again
+            Me.SelectFirstCell()
             Return True
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -659,7 +704,7 @@ Public Class PaletteControl
         System.IO.File.AppendAllText(path, tmp)
 
         For i = 1 To 40
-            Dim idx As Integer = (i Mod Me._Cells.Count)
+            Dim idx As Integer = ((i - 1) Mod Me._Cells.Count)
             tmp = "    <Color RGB=""" + CType(Me._Cells.GetCell(idx), Cell).getColorHexRGB + """>" + Environment.NewLine
             System.IO.File.AppendAllText(path, tmp)
             tmp = "        <Optical Ambient=""" + Ambient + """ Transparency=""" + Transparency + """ Diffuse=""" + Diffuse + """ Specularity=""" + Specularity + """ Shininess=""" + Shininess + """ Emission=""" + Emission + """/>" + Environment.NewLine

@@ -239,7 +239,6 @@ Partial Class configForm
         '
         'rbRGB
         '
-        Me.rbRGB.AutoCheck = False
         Me.rbRGB.AutoSize = True
         Me.rbRGB.Checked = True
         Me.rbRGB.Location = New System.Drawing.Point(19, 22)
@@ -284,7 +283,7 @@ Partial Class configForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(179, 324)
+        Me.ClientSize = New System.Drawing.Size(358, 324)
         Me.Controls.Add(Me.gbSensitivity)
         Me.Controls.Add(Me.gbCustom)
         Me.Controls.Add(Me.Label7)

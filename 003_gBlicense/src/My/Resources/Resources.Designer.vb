@@ -94,9 +94,9 @@ Namespace My.Resources
         '<summary>
         '  Looks up a localized resource of type System.Drawing.Bitmap.
         '</summary>
-        Friend ReadOnly Property dorsatra() As System.Drawing.Bitmap
+        Friend ReadOnly Property genovate() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("dorsatra", resourceCulture)
+                Dim obj As Object = ResourceManager.GetObject("genovate", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
@@ -104,9 +104,9 @@ Namespace My.Resources
         '<summary>
         '  Looks up a localized resource of type System.Drawing.Bitmap.
         '</summary>
-        Friend ReadOnly Property DorsatraLicenseScreen_bkgr() As System.Drawing.Bitmap
+        Friend ReadOnly Property GenovateLicenseScreen_bkgr() As System.Drawing.Bitmap
             Get
-                Dim obj As Object = ResourceManager.GetObject("DorsatraLicenseScreen_bkgr", resourceCulture)
+                Dim obj As Object = ResourceManager.GetObject("GenovateLicenseScreen_bkgr", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
