@@ -71,6 +71,7 @@ Public Class GenoColorTests
             Assert.Equal(k.Value, p.Current.index)
             Assert.Equal(picked, CellAt(p, k.Value).cColor)
         Next
+        Assert.Null(p.Cells.GetCell(17, 0))
     End Sub
 
     <Fact>
@@ -124,6 +125,13 @@ Public Class GenoColorTests
 
         OnNextForm(Sub(box) box.Close())
         Assert.False(p.loadFromFile(Path.Combine(tmp, "none.ncf")))
+
+        Using fs As New FileStream(f, FileMode.Create)
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(fs, New Hashtable From {{"layout", PaletteStyle.Slim}, {"other", New Version(1, 0)}})
+        End Using
+        OnNextForm(Sub(box) box.Close())
+        Assert.False(p.loadFromFile(f))
+        Assert.Equal(PaletteStyle.Patch4, p.Style)
     End Sub
 
     <Fact>
@@ -202,6 +210,8 @@ Public Class GenoColorTests
         Dim c, m, y, k As Byte
         Call New GenoColor.GenoColor().RGBtoCMYK(255, 0, 0, c, m, y, k)
         Assert.Equal(New Byte() {0, 100, 100, 0}, New Byte() {c, m, y, k})
+        Call New GenoColor.GenoColor().RGBtoCMYK(0, 0, 0, c, m, y, k)
+        Assert.Equal(New Byte() {0, 0, 0, 100}, New Byte() {c, m, y, k})
         Dim cell As New Cell(Color.FromArgb(10, 255, 0), New Rectangle(0, 0, 1, 1), 0)
         Assert.Equal("0AFF00", cell.getColorHexRGB())
         Assert.Equal("#0AFF00", cell.Cname)

@@ -83,7 +83,7 @@ Public Class CellList
     ''' <param name="col"></param>
     ''' <returns></returns>
     Function GetCell(ByVal row As Integer, ByVal col As Integer) As Object
-        Dim c As Cell = New Cell(Color.White, New Rectangle(0, 0, 1, 1), -1)
+        Dim c As Cell = Nothing
         Dim clist As New ArrayList()
         Dim cnt As Integer
         Dim cnt2 As Integer
@@ -120,13 +120,15 @@ Public Class CellList
     Sub SetColor(ByVal idx As Integer, ByVal clr As Color)
         Dim ent As Object
         Dim celli As Cell
+        Dim colored As Boolean = False
 
         For Each ent In Me.Values
             celli = DirectCast(ent, Cell)
             If celli.index = idx Then
                 celli.cColor = clr
+                colored = True
             End If
         Next
-        Console.WriteLine("no cell colored!")
+        If Not colored Then Console.WriteLine("no cell colored!")
     End Sub
 End Class

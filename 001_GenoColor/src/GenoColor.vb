@@ -83,9 +83,12 @@ Public Class GenoColor
 
     Public Function RGBtoCMYK(ByVal r As Byte, ByVal g As Byte, ByVal b As Byte, ByRef c As Byte, ByRef m As Byte, ByRef y As Byte, ByRef k As Byte)
         Dim varC, varM, varY, varK As Double
-        ' Pure black would make 1 - varK zero below, so it returns first, leaving c, m, y and k as
-        ' passed in.
+        ' Pure black would make 1 - varK zero below, so it returns first with c = m = y = 0, k = 100.
         If r = 0 And g = 0 And b = 0 Then
+            c = 0
+            m = 0
+            y = 0
+            k = ref_Y
             Return ""
         End If
         varC = 1 - (r / 255)
@@ -207,7 +210,7 @@ Public Class GenoColor
                     _a = a
                     _b = b
                     _radius = Rnd()
-                    _theta = Rnd() * 6.18
+                    _theta = Rnd() * 2 * PI
                     ' Lightness is uniform between c - dL and c + dL.
                     _c = _c - (dL) + 2 * Rnd() * dL
                     ' The a/b offset has length _radius * dC, so the chroma shift stays below dC.

@@ -325,11 +325,10 @@ Public Class PaletteControl
     End Sub
 
     Public Function Repaint() As Graphics
-        Dim g As Graphics = Me.CreateGraphics
-        Dim g2 As Graphics = Me.CreateGraphics
-
-        Console.WriteLine("repaint")
-        Return Repaint(g)
+        Using g As Graphics = Me.CreateGraphics, g2 As Graphics = Me.CreateGraphics
+            Console.WriteLine("repaint")
+            Return Repaint(g)
+        End Using
     End Function
 
     Private Function Repaint(ByVal g As Graphics) As Graphics
@@ -342,7 +341,9 @@ Public Class PaletteControl
         For Each cellNum As String In Me._Cells.Keys
 
             c = CType(Me._Cells.Item(cellNum), Cell)
-            g.FillRectangle(New SolidBrush(c.cColor), c.Rect)
+            Using br As New SolidBrush(c.cColor)
+                g.FillRectangle(br, c.Rect)
+            End Using
 
         Next
 
@@ -413,6 +414,7 @@ Public Class PaletteControl
                 g.DrawLine(borderPen, r.Left, r.Bottom - 1, r.Right - 1, r.Bottom - 1)
                 g.DrawLine(borderPen, r.Right - 1, r.Top, r.Right - 1, r.Bottom)
             End If
+            borderPen.Dispose()
         End If
 
         'Draw locked cell marker
@@ -472,6 +474,7 @@ Public Class PaletteControl
 
                 g.DrawEllipse(lockPen, r)
             End If
+            lockPen.Dispose()
         Next
 
         Return g
@@ -636,6 +639,7 @@ Public Class PaletteControl
 
         Dim FS As New System.IO.FileStream(filename, System.IO.FileMode.Open)
         Dim BF As New BinaryFormatter
+        BF.Binder = New NcfBinder
         ct = New Hashtable
         'deserialize file to hashtable
         Try
@@ -680,8 +684,12 @@ Public Class PaletteControl
 
         g.Clear(Color.White)
         Me.Repaint(g)
-        img.Save(out, format)
-        img.Dispose()
+        g.Dispose()
+        Try
+            img.Save(out, format)
+        Finally
+            img.Dispose()
+        End Try
     End Sub
 
     'exports palette to SolidWorks color palette file (.ccs)
@@ -722,7 +730,8 @@ Public Class PaletteControl
         Dim clrVal As Short
         Dim FN As Integer = FreeFile()
 
-        'Open the file for writing
+        'Open the file for writing; binary mode does not truncate, so an older file goes first
+        System.IO.File.Delete(fileName)
         FileOpen(FN, fileName, OpenMode.Binary)
 
         Dim padD As Integer
@@ -834,8 +843,11 @@ Public Class PaletteControl
         'dirty hack
         Dim c1 As Color = Color.White
         Dim c2 As Color = Color.Gray
-        g.FillRectangle(New SolidBrush(c1), r)
-        g.FillRectangle(New SolidBrush(c2), rc)
+        Using b1 As New SolidBrush(c1), b2 As New SolidBrush(c2)
+            g.FillRectangle(b1, r)
+            g.FillRectangle(b2, rc)
+        End Using
+        g.Dispose()
     End Sub
 
     Private Sub PaletteControl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
@@ -1023,8 +1035,9 @@ Public Class PaletteControl
 
     Private Sub PaletteControl_paletteLayoutChangeEvent(ByVal sender As Object, ByVal e As paletteControlEventArgs) Handles Me.paletteLayoutChangeEvent
         'clean palette rectangle area on layout change
-        Dim g As Graphics = Me.CreateGraphics
-        g.FillRectangle(New SolidBrush(Color.White), Me._PaletteRect)
+        Using g As Graphics = Me.CreateGraphics, br As New SolidBrush(Color.White)
+            g.FillRectangle(br, Me._PaletteRect)
+        End Using
     End Sub
 
     Private Sub PaletteControl_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseClick
@@ -1062,5 +1075,17 @@ Public Class PaletteControl
             Me._Current = c
         End If
     End Sub
+
+    'lets a .ncf file bring back only the types that saveToFile writes
+    Private Class NcfBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            For Each t As Type In New Type() {GetType(Hashtable), GetType(Cell), GetType(PaletteStyle), GetType(Color), GetType(Rectangle)}
+                If t.FullName = typeName Then Return t
+            Next
+            Throw New System.Runtime.Serialization.SerializationException("Not a palette file: " + typeName)
+        End Function
+    End Class
 
 End Class
