@@ -1,7 +1,5 @@
 Option Explicit On
 Option Strict On
-#Region "imports"
-#End Region
 
 
 ''' <summary>
@@ -56,9 +54,9 @@ Public Class Cell
         ' Hex on a Byte gives one or two uppercase digits with no padding, so each channel is
         ' padded to two below. Example: R=10, G=255, B=0 gives "0AFF00".
         Dim r, g, b As String
-        r = Hex(cColor.R).ToString
-        g = Hex(cColor.G).ToString
-        b = Hex(cColor.B).ToString
+        r = Hex(cColor.R)
+        g = Hex(cColor.G)
+        b = Hex(cColor.B)
         If r.Length = 1 Then r = "0" & r
         If g.Length = 1 Then g = "0" & g
         If b.Length = 1 Then b = "0" & b
@@ -78,9 +76,9 @@ Public Class Cell
             '- return as #RRGGBB
             If _name IsNot Nothing Then Return _name
             Dim r, g, b As String
-            r = Hex(cColor.R).ToString
-            g = Hex(cColor.G).ToString
-            b = Hex(cColor.B).ToString
+            r = Hex(cColor.R)
+            g = Hex(cColor.G)
+            b = Hex(cColor.B)
             If r.Length = 1 Then r = "0" & r
             If g.Length = 1 Then g = "0" & g
             If b.Length = 1 Then b = "0" & b
@@ -164,11 +162,7 @@ Public Class Cell
     ''' returned as Object, so callers must cast it to Cell.
     ''' </summary>
     Function clone() As Object
-        Dim c As Cell
-        Dim White As Color = Color.White
-        Dim Black As New Rectangle(0, 0, 1, 1)
-
-        c = New Cell(White, Black, -1)
+        Dim c As New Cell(Color.White, New Rectangle(0, 0, 1, 1), -1)
 
         c.cColor = cColor
         ' This copies the backing field, not the derived hex. A source with no set name gives

@@ -108,9 +108,6 @@ Public Class CellList
                 Exit For
             End If
         Next
-        If c Is Nothing Then
-            Return Nothing
-        End If
         Return c
     End Function
 

@@ -218,8 +218,6 @@ Public Class GenoColor
                     _b = _b + (_radius * dC * Sin(_theta))
                 Loop While CIEtoRGB(_c, _a, _b, rgb) = False
                 cell.cColor = rgb
-            Else
-                cell.cColor = cell.cColor
             End If
         Next
 

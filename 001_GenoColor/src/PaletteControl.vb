@@ -319,13 +319,12 @@ Public Class PaletteControl
 
             c.cColor = CType(oldCells.GetCell(i).cColor, Color)
             c.isLocked = CBool(oldCells.GetCell(i).isLocked)
-            c = Nothing
         Next i
         Me.Repaint()
     End Sub
 
     Public Function Repaint() As Graphics
-        Using g As Graphics = Me.CreateGraphics, g2 As Graphics = Me.CreateGraphics
+        Using g As Graphics = Me.CreateGraphics
             Console.WriteLine("repaint")
             Return Repaint(g)
         End Using
@@ -348,7 +347,7 @@ Public Class PaletteControl
         Next
 
         'Draw selected cell border
-        If Me._Current Is Nothing = False Then
+        If Me._Current IsNot Nothing Then
             r = Me._Current.Rect
             clr = Me._Current.cColor
             Dim r1, g1, b1, l As Integer
@@ -841,9 +840,7 @@ Public Class PaletteControl
         'paint mouse pointer pos. pattern
         Dim g As Graphics = Me.CreateGraphics
         'dirty hack
-        Dim c1 As Color = Color.White
-        Dim c2 As Color = Color.Gray
-        Using b1 As New SolidBrush(c1), b2 As New SolidBrush(c2)
+        Using b1 As New SolidBrush(Color.White), b2 As New SolidBrush(Color.Gray)
             g.FillRectangle(b1, r)
             g.FillRectangle(b2, rc)
         End Using
@@ -996,7 +993,7 @@ Public Class PaletteControl
                 End Select
 
 
-                If startC Is Nothing = False Then
+                If startC IsNot Nothing Then
                     Me.SelectCell(startC)
                     Me._clicked = e.Location
                 End If

@@ -3,16 +3,12 @@
 ''' </summary>
 Public Class aboutForm
     Private Sub cmdFeedback_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFeedback.Click
-        Dim strToSend As System.String
-        strToSend = "mailto: info@palettemaker.example"
-        Dim MailProcess As Diagnostics.Process
         ' Process.Start passes the mailto URI to the shell, which opens the default mail client.
-        MailProcess = Diagnostics.Process.Start(strToSend)
+        Diagnostics.Process.Start("mailto: info@palettemaker.example")
     End Sub
 
     Private Sub lbWebsite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lbWebsite.Click
-        Dim objProcess As System.Diagnostics.Process
-        objProcess = System.Diagnostics.Process.Start("http://www.palettemaker.example/color")
+        System.Diagnostics.Process.Start("http://www.palettemaker.example/color")
     End Sub
 
     ''' <summary>

@@ -30,45 +30,43 @@ Public Class configForm
     ''' its control.
     ''' </summary>
     Public Sub WriteINIData(ByVal fileNumber As Integer)
-        With Me
-            iniRecord.Name = "CustomRows"
-            iniRecord.valueInt = udRows.Value
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "CustomCols"
-            iniRecord.valueInt = udCols.Value
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "CustomGap"
-            iniRecord.valueInt = udGap.Value
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "CellSize"
-            iniRecord.valueInt = udCellSize.Value
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "Lightness"
-            iniRecord.valueInt = udL.Value
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "Chroma"
-            iniRecord.valueInt = udC.Value
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "DisplayRGB"
-            ' A checked box is stored as -1 and an unchecked one as 0; on load any nonzero value
-            ' counts as checked.
-            iniRecord.valueInt = rbRGB.Checked
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "DisplayHEX"
-            iniRecord.valueInt = rbHEX.Checked
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "DisplayHSB"
-            iniRecord.valueInt = rbHSB.Checked
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "DisplayCMYK"
-            iniRecord.valueInt = rbCMYK.Checked
-            FilePut(fileNumber, iniRecord)
-            iniRecord.Name = "Layout"
-            ' cbLayout is sorted, so this index follows the sorted item order; adding an item
-            ' shifts the saved indices.
-            iniRecord.valueInt = cbLayout.SelectedIndex
-            FilePut(fileNumber, iniRecord)
-        End With
+        iniRecord.Name = "CustomRows"
+        iniRecord.valueInt = udRows.Value
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "CustomCols"
+        iniRecord.valueInt = udCols.Value
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "CustomGap"
+        iniRecord.valueInt = udGap.Value
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "CellSize"
+        iniRecord.valueInt = udCellSize.Value
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "Lightness"
+        iniRecord.valueInt = udL.Value
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "Chroma"
+        iniRecord.valueInt = udC.Value
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "DisplayRGB"
+        ' A checked box is stored as -1 and an unchecked one as 0; on load any nonzero value
+        ' counts as checked.
+        iniRecord.valueInt = rbRGB.Checked
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "DisplayHEX"
+        iniRecord.valueInt = rbHEX.Checked
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "DisplayHSB"
+        iniRecord.valueInt = rbHSB.Checked
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "DisplayCMYK"
+        iniRecord.valueInt = rbCMYK.Checked
+        FilePut(fileNumber, iniRecord)
+        iniRecord.Name = "Layout"
+        ' cbLayout is sorted, so this index follows the sorted item order; adding an item
+        ' shifts the saved indices.
+        iniRecord.valueInt = cbLayout.SelectedIndex
+        FilePut(fileNumber, iniRecord)
     End Sub
     Public Sub ReadINIData()
         ReadINIData(fileFullName)
