@@ -88,7 +88,7 @@ Public Class GenoColor
             c = 0
             m = 0
             y = 0
-            k = ref_Y
+            k = 100
             Return ""
         End If
         varC = 1 - (r / 255)
@@ -106,12 +106,11 @@ Public Class GenoColor
             varK = varY
         End If
 
-        ' Scales by ref_Y, i.e. 100, to give percentages. Pure red gives c = 0, m = 100, y = 100,
-        ' k = 0.
-        c = (varC - varK) / (1 - varK) * ref_Y
-        m = (varM - varK) / (1 - varK) * ref_Y
-        y = (varY - varK) / (1 - varK) * ref_Y
-        k = varK * ref_Y
+        ' Scales by 100 to give percentages. Pure red gives c = 0, m = 100, y = 100, k = 0.
+        c = (varC - varK) / (1 - varK) * 100
+        m = (varM - varK) / (1 - varK) * 100
+        y = (varY - varK) / (1 - varK) * 100
+        k = varK * 100
         Return ""
     End Function
 
@@ -195,28 +194,27 @@ Public Class GenoColor
 
         ' Widens the spread by _lightness percent. For example, dL = 10 and _lightness = 50 give
         ' 10 * 1.5 = 15, stored back as an Integer.
-        dL = dL * (1 + _lightness / ref_Y)
-        dC = dC * (1 + _Chroma / ref_Y)
+        dL = dL * (1 + _lightness / 100)
+        dC = dC * (1 + _Chroma / 100)
 
-        Dim a, b, c, _a, _b, _c, _theta, _radius As Double
+        Dim L, a, b, _L, _a, _b, _theta, _radius As Double
 
-        ' c receives L here.
-        RGBtoCIE(rgb, c, a, b)
+        RGBtoCIE(rgb, L, a, b)
 
         For Each cell As Cell In cells.Values
             If cell.isLocked = False Then
                 Do
-                    _c = c
+                    _L = L
                     _a = a
                     _b = b
                     _radius = Rnd()
                     _theta = Rnd() * 2 * PI
-                    ' Lightness is uniform between c - dL and c + dL.
-                    _c = _c - (dL) + 2 * Rnd() * dL
+                    ' Lightness is uniform between L - dL and L + dL.
+                    _L = _L - (dL) + 2 * Rnd() * dL
                     ' The a/b offset has length _radius * dC, so the chroma shift stays below dC.
                     _a = _a + (_radius * dC * Cos(_theta))
                     _b = _b + (_radius * dC * Sin(_theta))
-                Loop While CIEtoRGB(_c, _a, _b, rgb) = False
+                Loop While CIEtoRGB(_L, _a, _b, rgb) = False
                 cell.cColor = rgb
             End If
         Next
