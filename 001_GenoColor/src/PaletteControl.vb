@@ -12,7 +12,7 @@ Public Class PaletteControl
     Public Event paletteSelectCellEvent(ByVal sender As Object, ByVal e As paletteControlEventArgs)
     Public Event paletteDoubleClickEvent(ByVal sender As Object, ByVal e As paletteControlEventArgs)
     Public Event paletteLayoutChangeEvent(ByVal sender As Object, ByVal e As paletteControlEventArgs)
-    Public Event paletteDragDopEvent(ByVal sender As Object, ByVal e As paletteControlEventArgs)
+    Public Event paletteDragDropEvent(ByVal sender As Object, ByVal e As paletteControlEventArgs)
 
     'fields
     Private _Firsts() As Integer = {8, 3, -1, -1, -1} 'first color idx in cell array when in mode : Patch16,Patch4,Slim,MxN,Huge
@@ -733,20 +733,20 @@ Public Class PaletteControl
         System.IO.File.Delete(fileName)
         FileOpen(FN, fileName, OpenMode.Binary)
 
-        Dim padD As Integer
+        Dim version As Integer
         Dim clrCount As Integer
-        Dim uEcd As System.Text.Encoding = System.Text.Encoding.BigEndianUnicode
+        Dim nameEncoding As System.Text.Encoding = System.Text.Encoding.BigEndianUnicode
 
         'rgb colors
-        padD = 1
-        FilePut(FN, FlipWord(padD))
+        version = 1
+        FilePut(FN, FlipWord(version))
 
         'number of colors
         clrCount = Me._Cells.Count()
         FilePut(FN, FlipWord(clrCount))
 
         Dim i As Integer
-        Dim tByte() As Char
+        Dim nameChars() As Char
 
         'each color in RGB16 (48 bit value: r16,g16,b16)
         For i = 0 To clrCount - 1
@@ -772,8 +772,8 @@ Public Class PaletteControl
         Next
 
         'write color names per color
-        padD = 2
-        FilePut(FN, FlipWord(padD))
+        version = 2
+        FilePut(FN, FlipWord(version))
 
         'number of colors
         FilePut(FN, FlipWord(clrCount))
@@ -804,9 +804,9 @@ Public Class PaletteControl
             FilePut(FN, clrVal)
 
             'raw text of cname
-            tByte = CType(Me._Cells.GetCell(i), Cell).Cname.ToCharArray
+            nameChars = CType(Me._Cells.GetCell(i), Cell).Cname.ToCharArray
             FilePut(FN, FlipWord(CType(Me._Cells.GetCell(i), Cell).Cname.Length + 1))
-            FilePut(FN, uEcd.GetBytes(tByte))
+            FilePut(FN, nameEncoding.GetBytes(nameChars))
 
             FilePut(FN, clrVal)
 
@@ -1009,7 +1009,7 @@ Public Class PaletteControl
                     e1 = New paletteControlEventArgs(Me.pColor)
                 End If
 
-                RaiseEvent paletteDragDopEvent(Nothing, e1)
+                RaiseEvent paletteDragDropEvent(Nothing, e1)
                 Me.SelectCell(startC)
 
             End If
