@@ -135,11 +135,11 @@ Public Class PaletteControl
     'custom layout cell size
     Public Property CellSize() As Integer
         Get
-            Return Me._CellSize(3).Width
+            Return Me._CellSize(PaletteStyle.CustomMxN).Width
         End Get
         Set(ByVal Value As Integer)
-            Me._CellSize(3).Width = Value
-            Me._CellSize(3).Height = Value
+            Me._CellSize(PaletteStyle.CustomMxN).Width = Value
+            Me._CellSize(PaletteStyle.CustomMxN).Height = Value
             Me._customLayoutChangedFlag = True
         End Set
     End Property
@@ -147,10 +147,10 @@ Public Class PaletteControl
     'custom layout cell spacing
     Public Property Gaps() As Integer
         Get
-            Return Me._Gaps(3)
+            Return Me._Gaps(PaletteStyle.CustomMxN)
         End Get
         Set(ByVal Value As Integer)
-            Me._Gaps(3) = Value
+            Me._Gaps(PaletteStyle.CustomMxN) = Value
             Me._customLayoutChangedFlag = True
         End Set
     End Property
