@@ -14,26 +14,10 @@ Public Class CellList
     Inherits Hashtable
 
 
-#Region "empty"
-    ''' <summary>
-    '''   calls constructor
-    ''' </summary>
-    ''' <remarks>
-    '''   nah
-    ''' </remarks>
-#End Region
     Public Sub New()
     End Sub
 
 
-#Region "get"
-    ''' <summary>
-    '''   get first cell having this index
-    ''' </summary>
-    ''' <remarks>
-    '''   nah
-    ''' </remarks>
-#End Region
     ''' <summary>
     ''' Hashtable enumeration order is unspecified, so if several cells share an index, which
     ''' one is returned is not defined. Returns Nothing when no cell matches.
@@ -53,15 +37,6 @@ Public Class CellList
     End Function
 
 
-#Region "overrides"
-    ''' <summary>
-    '''   returns sorted keys
-    ''' </summary>
-    ''' <value>ints</value>
-    ''' <remarks>
-    '''   is overridden, nah
-    ''' </remarks>
-#End Region
     ''' <summary>
     ''' This returns a sorted copy, and editing it does not change the table. All keys must be
     ''' comparable with each other, or Sort throws. Enumerating the table itself is still
