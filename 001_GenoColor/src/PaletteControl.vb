@@ -693,12 +693,12 @@ Public Class PaletteControl
 
     'exports palette to SolidWorks color palette file (.ccs)
     Public Sub toSWPalette(ByVal path As String, ByVal name As String)
-        Dim Ambient As String = Decimal.Round(CType(1, Decimal), 6).ToString
-        Dim Transparency As String = Decimal.Round(CType(0, Decimal), 6).ToString
-        Dim Diffuse As String = Decimal.Round(CType(1, Decimal), 6).ToString
-        Dim Specularity As String = Decimal.Round(CType(1, Decimal), 6).ToString
-        Dim Shininess As String = Decimal.Round(CType(0.3, Decimal), 6).ToString
-        Dim Emission As String = Decimal.Round(CType(0, Decimal), 6).ToString
+        Dim Ambient As String = Decimal.Round(1D, 6).ToString
+        Dim Transparency As String = Decimal.Round(0D, 6).ToString
+        Dim Diffuse As String = Decimal.Round(1D, 6).ToString
+        Dim Specularity As String = Decimal.Round(1D, 6).ToString
+        Dim Shininess As String = Decimal.Round(0.3D, 6).ToString
+        Dim Emission As String = Decimal.Round(0D, 6).ToString
         Dim tmp As String
         Dim i As Integer
 
