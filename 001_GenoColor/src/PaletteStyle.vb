@@ -1,9 +1,6 @@
 ''' <summary>
 '''  palette type selections
 ''' </summary>
-''' <remarks>
-'''  Patch16 = 4 bit coding, a 16 bit int (65536)
-''' </remarks>
 Public Enum PaletteStyle
     ''' <summary>
     ''' No explicit values are given, so the members are 0 to 4 in order and Patch16 is the

@@ -19,9 +19,6 @@ Public Class paletteControlEventArgs
     '''   for simple event handling
     ''' </summary>
     ''' <param name="s1">the string to send back</param>
-    ''' <remarks>
-    '''   handle clipboard change
-    ''' </remarks>
     Public Sub New(ByVal s1 As String)
         notify = s1
     End Sub
