@@ -838,13 +838,11 @@ Public Class PaletteControl
 
         'clean a previously painted mouse pointer pos.
         'paint mouse pointer pos. pattern
-        Dim g As Graphics = Me.CreateGraphics
         'dirty hack
-        Using b1 As New SolidBrush(Color.White), b2 As New SolidBrush(Color.Gray)
+        Using g As Graphics = Me.CreateGraphics, b1 As New SolidBrush(Color.White), b2 As New SolidBrush(Color.Gray)
             g.FillRectangle(b1, r)
             g.FillRectangle(b2, rc)
         End Using
-        g.Dispose()
     End Sub
 
     Private Sub PaletteControl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
